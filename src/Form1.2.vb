@@ -3,10 +3,7 @@ Imports System.IO
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Public fname2, fname6, str1 As String, pen As System.Drawing.Pen, _
-                    FileName As String, Mapname As String, Dirname As String, dot As Integer, crtx As Integer, crty As Integer, i As Integer, _
-                    xc As Integer, yc As Integer, dxGrid As Double, dyGrid As Double, dki As Integer, NxGrid As Integer, NyGrid As Integer, _
-                    ix As Integer, iy As Integer, x_length As Double, y_length As Double, Xscale As Double, Yscale As Double, Depth(,) As Double
+    Public fname2 As String
 
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Graphics from CreateGraphics is not kept by the control, so anything drawn here is lost

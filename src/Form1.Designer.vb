@@ -937,7 +937,7 @@ Partial Class Form1
         Controls.Add(Label1)
         Controls.Add(Label2)
         Font = New Font("標楷體", 12F, FontStyle.Regular, GraphicsUnit.Point)
-        FormBorderStyle = FormBorderStyle.FixedToolWindow
+        FormBorderStyle = FormBorderStyle.FixedSingle
         Name = "Form1"
         Text = "Form1"
         CType(PictureBox1, ComponentModel.ISupportInitialize).EndInit()
