@@ -336,11 +336,11 @@ Partial Public Class Form1
             yr_a = yc - (j - 1) * dyGrid
             tx = xr_a / dxGrid
             ty = yr_a / dyGrid
-            ' r1 and r2 each blend two neighbouring nodes by tx. The result then blends r1 toward
-            ' r2 by ty. Clicks in the last cell read index i + 1 or j + 1.
-            If xr_a >= 0.0# Then r1 = Depth(i, j) + tx * (Depth(i, j + 1) - Depth(i, j))
+            ' r1 and r2 each blend two nodes of a row (i and i + 1) by tx. The result then blends r1
+            ' toward r2 by ty. Clicks in the last cell read index i + 1 or j + 1.
+            If xr_a >= 0.0# Then r1 = Depth(i, j) + tx * (Depth(i + 1, j) - Depth(i, j))
             If xr_a < 0.0# Then r1 = Depth(i, j - 1) + tx * (Depth(i, j) - Depth(i, j - 1))
-            If yr_a >= 0.0# Then r2 = Depth(i + 1, j) + tx * (Depth(i + 1, j + 1) - Depth(i + 1, j))
+            If yr_a >= 0.0# Then r2 = Depth(i, j + 1) + tx * (Depth(i + 1, j + 1) - Depth(i, j + 1))
             If yr_a < 0.0# Then r2 = Depth(i, j) + tx * (Depth(i + 1, j) - Depth(i, j))
             ' Format rounds to two decimals and the string converts back to Double, e.g. 12.346
             ' becomes 12.35.
