@@ -73,10 +73,7 @@ Public Class RuleTests
     Public Sub Grid_WidensTheSearchUpToTheCutOffThenLeaves1000()
         Using s As New Session
             s.NewChart()
-            s.Press(s.Form.Contour_new, "10")
-            s.StartLine(5, 5)
-            s.Click(300, 90)
-            s.Press(s.Form.Endd)
+            s.NewContour("10", 300, 90)
             ' A new NyGrid of 3 gives 3 x 3 nodes, 150 px apart in x and 100 px in y; the search
             ' radius starts at 0.2 of the 180 px diagonal and grows to half of it.
             s.Press(s.Form.Grid, "1", "1", "1", "3", "1", "1", "5", "0.2", "0.5")

@@ -56,6 +56,16 @@ Friend NotInheritable Class Session
         Press(Form.Endd, "0")
     End Sub
 
+    ''' <summary>Traces a new contour at the typed depth through x, y pairs and closes it.</summary>
+    Public Sub NewContour(depth As String, ParamArray xy() As Integer)
+        Press(Form.Contour_new, depth)
+        StartLine(5, 5)
+        For k = 0 To xy.Length - 1 Step 2
+            Click(xy(k), xy(k + 1))
+        Next
+        Press(Form.Endd)
+    End Sub
+
     ''' <summary>Right-clicks the picture, then sets the line's start with a left click.</summary>
     Public Sub StartLine(x As Integer, y As Integer)
         Run(Sub() Mouse(MouseButtons.Right, 0, 0), {})
