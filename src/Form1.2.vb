@@ -58,7 +58,7 @@ Partial Public Class Form1
                     xx = x1 * CTheta - y1 * STheta ' 逆時針轉負角度
                     yy = x1 * STheta + y1 * CTheta
                     Xe = -xx * SinTheta + yy * CosTheta
-                    Ye = -xx * CosTheta * SinPhi - yy * SinTheta * CosPhi + z1 * SinPhi
+                    Ye = -xx * CosTheta * CosPhi - yy * SinTheta * CosPhi + z1 * SinPhi
                     ' Le pushes the scene away from the eye; Ze must stay non-zero and Ls*Xe/Ze
                     ' must fit an Integer, or the conversion to Sx/Sy throws.
                     Ze = -xx * CosTheta * SinPhi - yy * SinTheta * SinPhi - z1 * CosPhi + Le

@@ -28,6 +28,7 @@ Partial Public Class Form1
             Exit Sub
         End If
         If proce_num = 1 Then
+            brush.Color = System.Drawing.Color.Black
             g.FillEllipse(brush, e.X, e.Y, dot, dot) '小圓點顯示起始點選定處
             Dim ans_start As MsgBoxResult
             ans_start = MsgBox("滑鼠鍵入位置是否正確？", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "結束詢問")
@@ -49,11 +50,12 @@ Partial Public Class Form1
                 x_layout(layoutline, dki) = xc
                 y_layout(layoutline, dki) = yc
                 str = InputBox("鍵入該點水深(m)", "鍵入該點水深(m)，海岸線或外海防波堤為該點水深，港內碼頭為設計水深：", "")
-                ' Ending here leaves this point in x_layout and y_layout and counted in dki. It is
-                ' not written to the file, and layout_dki keeps the old count. Answering No goes
-                ' on with Val of empty text, which is 0.
+                ' Ending here takes the point back from dki; it is not written to the file, and
+                ' layout_dki keeps the old count. Answering No goes on with Val of empty text,
+                ' which is 0.
                 If str = "" Or Len(Trim(str)) = 0 Then
                     If MsgBox("未輸入資料，是否結束？", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "結束詢問") = MsgBoxResult.Yes Then
+                        dki -= 1
                         Exit Sub
                     End If
                 End If
@@ -75,6 +77,7 @@ Partial Public Class Form1
             End If
         End If
         If proce_num = 2 Then
+            brush.Color = System.Drawing.Color.Black
             g.FillEllipse(brush, e.X, e.Y, dot, dot) '小圓點顯示起始點選定處
             Dim ans_start As MsgBoxResult
             ans_start = MsgBox("滑鼠鍵入位置是否正確？", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "結束詢問")
@@ -94,6 +97,7 @@ Partial Public Class Form1
                 str = InputBox("鍵入該點水深(m)", "鍵入該點水深(m)，海岸線或外海防波堤為該點水深，港內碼頭為設計水深：", "")
                 If str = "" Or Len(Trim(str)) = 0 Then
                     If MsgBox("未輸入資料，是否結束？", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "結束詢問") = MsgBoxResult.Yes Then
+                        dki -= 1
                         Exit Sub
                     End If
                 End If
@@ -110,8 +114,8 @@ Partial Public Class Form1
             End If
         End If
         If proce_num = 3 Then
-            ' This branch sets the brush black before the preview, so a preview after a rejected
-            ' point is still visible.
+            ' The brush is set black before the preview, so a preview after a rejected point is
+            ' still visible.
             brush.Color = System.Drawing.Color.Black '小圓點顯示起始點選定處
             g.FillEllipse(brush, e.X, e.Y, dot, dot)
             Dim ans_start As MsgBoxResult
@@ -126,15 +130,16 @@ Partial Public Class Form1
                 xc = e.X
                 yc = e.Y
                 dki += 1
-                x_layout(layoutline, dki) = xc
-                y_layout(layoutline, dki) = yc
+                x_layout(layoutline_renew, dki) = xc
+                y_layout(layoutline_renew, dki) = yc
                 str = InputBox("鍵入該點水深(m)", "鍵入該點水深(m)，海岸線或外海防波堤為該點水深，港內碼頭為設計水深：", "")
                 If str = "" Or Len(Trim(str)) = 0 Then
                     If MsgBox("未輸入資料，是否結束？", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "結束詢問") = MsgBoxResult.Yes Then
+                        dki -= 1
                         Exit Sub
                     End If
                 End If
-                z_layout(layoutline, dki) = -Val(str)
+                z_layout(layoutline_renew, dki) = -Val(str)
                 PrintLine(2, CStr(xc) + "," + CStr(yc) + "," + CStr(-Val(str)) + "," + CStr(dki))
                 CooriX.Text = Format(xc, "###0")
                 CooriY.Text = Format(yc, "###0")
@@ -326,12 +331,10 @@ Partial Public Class Form1
             yc = e.Y
             x1 = xc * Xscale
             y1 = yc * Yscale
-            ' The \ operator converts dxGrid to a whole number first. Example: dxGrid = 100 and xc
-            ' = 250 give i = 3, xr_a = 50, tx = 0.5. When dxGrid is not whole, this can put i one
-            ' cell past the click and make xr_a slightly negative. Example: dxGrid = 100.4 and xc
-            ' = 200 give i = 3, xr_a = -0.8.
-            i = xc \ dxGrid + 1
-            j = yc \ dyGrid + 1
+            ' Example: dxGrid = 100 and xc = 250 give i = 3, xr_a = 50, tx = 0.5; with dxGrid =
+            ' 100.4 and xc = 200, i = 2 and xr_a = 99.6.
+            i = Int(xc / dxGrid) + 1
+            j = Int(yc / dyGrid) + 1
             xr_a = xc - (i - 1) * dxGrid
             yr_a = yc - (j - 1) * dyGrid
             tx = xr_a / dxGrid
@@ -339,7 +342,7 @@ Partial Public Class Form1
             ' r1 and r2 each blend two nodes of a row (i and i + 1) by tx. The result then blends r1
             ' toward r2 by ty. Clicks in the last cell read index i + 1 or j + 1.
             If xr_a >= 0.0# Then r1 = Depth(i, j) + tx * (Depth(i + 1, j) - Depth(i, j))
-            If xr_a < 0.0# Then r1 = Depth(i, j - 1) + tx * (Depth(i, j) - Depth(i, j - 1))
+            If xr_a < 0.0# Then r1 = Depth(i, j) + tx * (Depth(i, j) - Depth(i - 1, j))
             If yr_a >= 0.0# Then r2 = Depth(i, j + 1) + tx * (Depth(i + 1, j + 1) - Depth(i, j + 1))
             If yr_a < 0.0# Then r2 = Depth(i, j) + tx * (Depth(i + 1, j) - Depth(i, j))
             ' Format rounds to two decimals and the string converts back to Double, e.g. 12.346
@@ -410,11 +413,11 @@ Partial Public Class Form1
                 Exit Sub
             End If
         End If
-        ' The file is named by the typed number, and Output mode empties any existing file with
-        ' that number. Answering No above continues with Val of empty text, which is 0.
+        ' The file, the points and the count all take the next line number, which the typed
+        ' number is asked to be.
         layoutline_append = (Val(D))
         layoutline += 1
-        str = CStr(layoutline_append)
+        str = CStr(layoutline)
         fname6 = (Mapname + "_" + str + ".layout")
         FileOpen(2, fname6, OpenMode.Output)
         dki = 0

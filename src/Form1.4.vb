@@ -25,6 +25,7 @@ Partial Public Class Form1
         If D = "" Or Len(Trim(D)) = 0 Then
             ' Answering No goes on with an empty depth value.
             If MsgBox("未輸入資料，是否結束？", vbYesNo + vbQuestion, "結束詢問") = vbYes Then
+                contourline -= 1
                 Exit Sub
             End If
         End If
@@ -70,7 +71,8 @@ Partial Public Class Form1
                 Exit Sub
             End If
         End If
-        ' Only the file name uses this number; contourline still just counts up by one.
+        ' The file, the points and the count all take the next contour number, which the typed
+        ' number is asked to be.
         contourline_append = Val(str)
 
         contourline += 1
@@ -79,10 +81,11 @@ Partial Public Class Form1
         D = InputBox("輸入等深線值水深：", "等深線值輸入")
         If D = "" Or Len(Trim(D)) = 0 Then
             If MsgBox("未輸入資料，是否結束？", vbYesNo + vbQuestion, "結束詢問") = vbYes Then
+                contourline -= 1
                 Exit Sub
             End If
         End If
-        str = contourline_append
+        str = contourline
         fname6 = Mapname & "_" & str & ".contour"
         FileOpen(2, fname6, OpenMode.Output)
 
@@ -173,8 +176,8 @@ Partial Public Class Form1
         Dim ilayoutnum As Integer
         Dim xx, yy As Integer
         Dim xx1, yy1 As Integer
-        Dim zz As Integer
-        Dim zz1 As Integer
+        Dim zz As Double
+        Dim zz1 As Double
         Dim x1, y1 As Double
         Dim z1 As Double
         Dim pnj As Integer
@@ -210,10 +213,10 @@ Partial Public Class Form1
         For i = 1 To layout_dki(ilayoutnum) - 1
             xx = x_layout(ilayoutnum, i)
             yy = y_layout(ilayoutnum, i)
-            zz = CInt(z_layout(ilayoutnum, i))
+            zz = z_layout(ilayoutnum, i)
             xx1 = x_layout(ilayoutnum, i + 1)
             yy1 = y_layout(ilayoutnum, i + 1)
-            zz1 = CInt(z_layout(ilayoutnum, i + 1))
+            zz1 = z_layout(ilayoutnum, i + 1)
             g.DrawLine(pen, xx, yy, xx1, yy1)
             ' The dot's top-left corner sits on the node, so it is drawn below and to the right of
             ' the point.
@@ -323,8 +326,8 @@ Partial Public Class Form1
         Dim ilayoutnum As Integer
         Dim xx, yy As Integer
         Dim xx1, yy1 As Integer
-        Dim zz As Integer
-        Dim zz1 As Integer
+        Dim zz As Double
+        Dim zz1 As Double
         Dim x1, y1 As Double
         Dim z1 As Double
         Dim pnj As Integer
@@ -353,10 +356,10 @@ Partial Public Class Form1
         For i = 1 To layout_dki(ilayoutnum) - 1
             xx = x_layout(ilayoutnum, i)
             yy = y_layout(ilayoutnum, i)
-            zz = CInt(z_layout(ilayoutnum, i))
+            zz = z_layout(ilayoutnum, i)
             xx1 = x_layout(ilayoutnum, i + 1)
             yy1 = y_layout(ilayoutnum, i + 1)
-            zz1 = CInt(z_layout(ilayoutnum, i + 1))
+            zz1 = z_layout(ilayoutnum, i + 1)
             g.DrawLine(pen, xx, yy, xx1, yy1)
             g.FillEllipse(brush, xx, yy, dot, dot)
 239:

@@ -80,7 +80,7 @@ Partial Public Class Form1
                         Exit Sub  '操作を終了する
                     End If
                 End If
-                NyGrid = Val(str)
+                If Len(Trim(str)) <> 0 Then NyGrid = Val(str)
                 dyGrid = crty / (NyGrid - 1)    'CRTの網座標尺度
                 dxGrid = dyGrid * (x_length / y_length)
                 NxGrid = (crtx \ dxGrid) + 1
@@ -196,6 +196,8 @@ Partial Public Class Form1
                         yy = y_contour(i, dki)
                         zz = -z_contour(i, dki)
                         dis = Math.Sqrt((xx - xc) * (xx - xc) + (yy - yc) * (yy - yc))
+                        ' A point on the node gets a tiny distance, so its depth outweighs the rest.
+                        If dis = 0 Then dis = 0.000000001
                         If dis <= indexD Then
                             dkii += 1
                             c1 += zz / dis
@@ -211,9 +213,10 @@ Partial Public Class Form1
                 End If
 
                 ' With no point in range, the radius grows by 0.1 of the diagonal per pass until a
-                ' point is found or distance reaches cutoff. If none is found after at least one
-                ' pass, dep keeps the 1000 placed in Depth above.
+                ' point is found or distance reaches cutoff. If none is found, dep keeps the 1000
+                ' placed in Depth above.
                 If dkii = 0 Then
+                    dep = Depth(ix, iy)
                     Do While distance < cutoff
                         distance += 0.1
                         indexD = Math.Sqrt(dxGrid * dxGrid + dyGrid * dyGrid) * distance
@@ -227,6 +230,7 @@ Partial Public Class Form1
                                 zz = -z_contour(i, dki)
                                 dis = Math.Sqrt((xx - xc) * (xx - xc) + (yy - yc) * (yy - yc))
 
+                                If dis = 0 Then dis = 0.000000001
                                 If dis <= indexD Then
                                     dkiii += 1
                                     c1 += zz / dis
@@ -317,20 +321,19 @@ Partial Public Class Form1
         x1 = xc * Xscale
         y1 = yc * Yscale
 
-        ' The integer division rounds dxGrid first. With dxGrid = 40 and xc = 85, i = 3, xr_a = 5
-        ' and tx = 0.125.
-        i = (xc \ dxGrid) + 1
-        j = (yc \ dyGrid) + 1
+        ' With dxGrid = 40 and xc = 85, i = 3, xr_a = 5 and tx = 0.125.
+        i = Int(xc / dxGrid) + 1
+        j = Int(yc / dyGrid) + 1
         xr_a = xc - (i - 1) * dxGrid
         yr_a = yc - (j - 1) * dyGrid
 
         tx = xr_a / dxGrid
         ty = yr_a / dyGrid
         '※以下は、ｔx,tyを使って内挿計算
-        If xr_a >= 0 Then r1 = Depth(i, j) + tx * (Depth(i, j + 1) - Depth(i, j))
-        If xr_a < 0 Then r1 = Depth(i, j - 1) + tx * (Depth(i, j) - Depth(i, j - 1))
+        If xr_a >= 0 Then r1 = Depth(i, j) + tx * (Depth(i + 1, j) - Depth(i, j))
+        If xr_a < 0 Then r1 = Depth(i, j) + tx * (Depth(i, j) - Depth(i - 1, j))
 
-        If yr_a >= 0 Then r2 = Depth(i + 1, j) + tx * (Depth(i + 1, j + 1) - Depth(i + 1, j))
+        If yr_a >= 0 Then r2 = Depth(i, j + 1) + tx * (Depth(i + 1, j + 1) - Depth(i, j + 1))
         If yr_a < 0 Then r2 = Depth(i, j) + tx * (Depth(i + 1, j) - Depth(i, j))
 
         ' depth_xy holds the depth formatted to two decimals.

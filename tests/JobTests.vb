@@ -40,10 +40,11 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub HarborAppend_WritesTheTypedLayoutNumber()
+    Public Sub HarborAppend_AddsTheNextLayoutLine()
         Using s As New Session
             s.NewChart()
-            s.Press(s.Form.Harborappend, "1")
+            ' An empty number answered No still writes the line that the chart counts.
+            s.Press(s.Form.Harborappend, "", "No")
             s.StartLine(1, 1)
             s.Click(30, 40, "Yes", "3")
             s.Press(s.Form.Endd, "0")
@@ -78,10 +79,10 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub ContourAppend_WritesTheTypedContourNumber()
+    Public Sub ContourAppend_AddsTheNextContour()
         Using s As New Session
             s.NewChart()
-            s.Press(s.Form.Contour_append, "1", "15")
+            s.Press(s.Form.Contour_append, "", "No", "15")
             s.StartLine(5, 5)
             s.Click(50, 60)
             s.Press(s.Form.Endd)
@@ -122,9 +123,9 @@ Public Class JobTests
     Public Sub QuayNode_DividesEachSegmentIntoTheTypedNumberOfParts()
         Using s As New Session
             s.NewChart()
-            s.NewLayout(10, 10, 10, 40, 10, 40, 40, 70, 40)
+            s.NewLayout(10, 10, 10.4, 40, 10, 40.7, 40, 70, 40)
             s.Press(s.Form.tb_quayNode, "1", "2", "0")
-            Assert.Equal({"10,10,-10,1", "20,10,-20,2", "30,10,-30,3", "40,10,-40,4", "40,70,-40,5"}, s.Lines("port_1.quaynode"))
+            Assert.Equal({"10,10,-10.4,1", "20,10,-20.5,2", "30,10,-30.6,3", "40,10,-40.7,4", "40,70,-40,5"}, s.Lines("port_1.quaynode"))
             Assert.Equal("5,quaynode_dki(1)", s.Lines("port.chart")(8))
         End Using
     End Sub
@@ -133,9 +134,9 @@ Public Class JobTests
     Public Sub QuayDepth_WritesTheDividedLayoutAsContourZero()
         Using s As New Session
             s.NewChart()
-            s.NewLayout(10, 10, 10, 40, 10, 40, 40, 70, 40)
+            s.NewLayout(10, 10, 10.4, 40, 10, 40.6, 40, 70, 40)
             s.Press(s.Form.tb_quayDepth, "1", "1", "0")
-            Assert.Equal({"10,10,-10,1", "25,10,-25,2", "40,10,-40,3", "40,70,-40,4"}, s.Lines("port_0.contour"))
+            Assert.Equal({"10,10,-10.4,1", "25,10,-25.5,2", "40,10,-40.6,3", "40,70,-40,4"}, s.Lines("port_0.contour"))
             Assert.Equal(4, s.Form.contour_dki(0))
         End Using
     End Sub
@@ -144,13 +145,16 @@ Public Class JobTests
     Public Sub Grid_InterpolatesEveryNodeFromTheContours()
         Using s As New Session
             s.NewChart()
-            s.NewContour("10", 150, 48)
+            s.NewContour("10", 150, 48, 225, 100)
             s.NewContour("20", 150, 54)
-            s.Press(s.Form.Grid, "1", "1", "0", "5", "0.2", "2")
+            ' An empty NyGrid answered No keeps the grid; a cut-off at the base ratio widens nothing.
+            s.Press(s.Form.Grid, "1", "1", "1", "", "No", "1", "1", "5", "0.2", "0.2")
             Dim grid = s.Lines("port.grid")
             Assert.Equal(25, grid.Length)
             Assert.Equal("1,1,-5.00,GridDepth", grid(0))
-            Assert.Equal("3,2,-13.33,GridDepth", grid(11))
+            Assert.Equal({"3,2,-13.33,GridDepth", "3,3,1000.00,GridDepth"}, grid.Skip(11).Take(2))
+            ' Node (4, 3) lies on a contour point and takes its depth.
+            Assert.Equal("4,3,-10.00,GridDepth", grid(17))
         End Using
     End Sub
 
@@ -201,11 +205,11 @@ Public Class JobTests
         Using s As New Session
             s.NewChart()
             s.NewLayout(10, 10, 5, 60, 80, 7)
-            s.Form.Thetaa.Text = "90" : s.Form.Phii.Text = "0"
+            s.Form.Thetaa.Text = "0" : s.Form.Phii.Text = "0"
             s.Form.Lee.Text = "2000" : s.Form.Lss.Text = "2070"
             s.Press(s.Form.Bt_perspective)
-            ' Seen from above at 90 degrees, (x, y, -7) lands at (-y, x) times Ls / (Le + 70).
-            Assert.Equal({-80, 60}, {s.Form.xx2, s.Form.yy2})
+            ' Seen from straight above, (x, y, -7) lands at (y, -x) times Ls / (Le + 70).
+            Assert.Equal({80, -60}, {s.Form.xx2, s.Form.yy2})
         End Using
     End Sub
 

@@ -12,17 +12,12 @@ Public Class RuleTests
             s.NewChart()
             s.Press(s.Form.Harbornew)
             s.StartLine(1, 1)
-            s.Click(20, 20, "Yes", "", "Yes")
-            s.Press(s.Form.Endd)
-            Assert.Empty(s.Lines("port_1.layout"))
-            Assert.Equal("0,layoutline", s.Lines("port.chart")(6))
-
-            s.Press(s.Form.Harbornew)
-            s.StartLine(1, 1)
+            s.Click(10, 20, "Yes", "", "Yes")
             s.Click(20, 20, "Yes", "", "No")
             s.Click(50, 20, "Yes", "4")
             s.Press(s.Form.Endd, "0")
             Assert.Equal({"20,20,0,1", "50,20,-4,2"}, s.Lines("port_1.layout"))
+            Assert.Equal("2,layout_dki(1)", s.Lines("port.chart")(7))
 
             ' QuayNode asks again for the layout number and for the segment's count.
             s.Press(s.Form.tb_quayNode, "", "No", "1", "", "No", "0")

@@ -47,7 +47,7 @@ Friend NotInheritable Class Session
     End Sub
 
     ''' <summary>Traces a layout line through x, y, depth triples and closes it with 單項確定.</summary>
-    Public Sub NewLayout(ParamArray xyDepth() As Integer)
+    Public Sub NewLayout(ParamArray xyDepth() As Double)
         Press(Form.Harbornew)
         StartLine(1, 1)
         For k = 0 To xyDepth.Length - 1 Step 3
