@@ -12,6 +12,7 @@ Public Class RuleTests
             s.NewChart()
             s.Press(s.Form.Harbornew)
             s.StartLine(1, 1)
+            ' The point ended at its depth is neither written nor counted.
             s.Click(10, 20, "Yes", "", "Yes")
             s.Click(20, 20, "Yes", "", "No")
             s.Click(50, 20, "Yes", "4")
