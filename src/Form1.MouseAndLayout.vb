@@ -427,7 +427,7 @@ Partial Public Class Form1
 
     End Sub
     Private Sub Harborrepair_Click(sender As Object, e As EventArgs) Handles Harborrepair.Click
-        Dim ans_harborepair As MsgBoxResult
+        Dim ans_harborrepair As MsgBoxResult
         proce_num = 3
         procedure = 1
         TerrianGenData()
@@ -444,9 +444,9 @@ Partial Public Class Form1
         str = InputBox("輸入欲修改港池配置檔編號",
                        "選定修改港池配置，從資料夾或海圖覓得欲修改港池配置檔layout編號：", "")
         If str = "" Or Len(Trim(str)) = 0 Then
-            ans_harborepair = MsgBox("未輸入資料，是否結束？", MsgBoxStyle.YesNo +
+            ans_harborrepair = MsgBox("未輸入資料，是否結束？", MsgBoxStyle.YesNo +
         MsgBoxStyle.Question, "結束詢問")
-            If ans_harborepair <> MsgBoxResult.Yes Then '按下NO
+            If ans_harborrepair <> MsgBoxResult.Yes Then '按下NO
             Else
                 Exit Sub
             End If

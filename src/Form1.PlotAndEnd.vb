@@ -213,7 +213,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub EndSeaMap_Click_1(sender As Object, e As EventArgs) Handles EndSeaMap.Click
+    Private Sub EndSeaMap_Click(sender As Object, e As EventArgs) Handles EndSeaMap.Click
         g.Clear(PictureBox1.BackColor)
         Me.Close()
     End Sub
