@@ -250,9 +250,9 @@ Partial Public Class Form1
                 ' and yy still hold the segment start, because the loop below reuses them for
                 ' drawing. Example: x from 10 to 40 with pnj = 2 gives a step of 10, nodes at 20
                 ' and 30, then the end point 40.
-                x1 = CDbl(xx1 - xx) / (pnj + 1)
-                y1 = CDbl(yy1 - yy) / (pnj + 1)
-                z1 = CDbl(zz1 - zz) / (pnj + 1)
+                x1 = (xx1 - xx) / (pnj + 1)
+                y1 = (yy1 - yy) / (pnj + 1)
+                z1 = (zz1 - zz) / (pnj + 1)
                 For j = 1 To pnj
                     dki += 1
                     x_quaynode(ilayoutnum, dki) = CInt(x_layout(ilayoutnum, i) + x1 * j)
@@ -384,9 +384,9 @@ Partial Public Class Form1
             If pnj <> 0 Then
                 ' As in QuayNode, the steps must be computed before xx and yy are reused for
                 ' drawing. The segment is cut into pnj+1 equal parts.
-                x1 = CDbl(xx1 - xx) / (pnj + 1)
-                y1 = CDbl(yy1 - yy) / (pnj + 1)
-                z1 = CDbl(zz1 - zz) / (pnj + 1)
+                x1 = (xx1 - xx) / (pnj + 1)
+                y1 = (yy1 - yy) / (pnj + 1)
+                z1 = (zz1 - zz) / (pnj + 1)
                 For j = 1 To pnj
                     dki += 1
                     x_quaydepth(ilayoutnum, dki) = CInt(x_layout(ilayoutnum, i) + x1 * j)
@@ -421,8 +421,8 @@ Partial Public Class Form1
             xxx = x_quaydepth(ilayoutnum, i)
             yyy = y_quaydepth(ilayoutnum, i)
             zzz = z_quaydepth(ilayoutnum, i)
-            x_contour(0, i) = CInt(xxx)
-            y_contour(0, i) = CInt(yyy)
+            x_contour(0, i) = xxx
+            y_contour(0, i) = yyy
             z_contour(0, i) = zzz
 
             PrintLine(6, CStr(xxx) & "," & CStr(yyy) & "," & CStr(zzz) & "," & CStr(i))

@@ -104,10 +104,10 @@ Partial Public Class Form1
             ' NyGrid must be at least 2. E.g. crty 600, NyGrid 61 gives dyGrid 10; with
             ' x_length/y_length 1.5, dxGrid 15, NxGrid 800\15+1 = 54, then dxGrid 800/53 ≈ 15.09
             ' so the columns end exactly at crtx.
-            dyGrid = (crty / CDbl(NyGrid - 1))
+            dyGrid = crty / (NyGrid - 1)
             dxGrid = dyGrid * (x_length / y_length)
             NxGrid = crtx \ dxGrid + 1
-            dxGrid = crtx / CDbl(NxGrid - 1)
+            dxGrid = crtx / (NxGrid - 1)
             ReDim Depth(NxGrid, NyGrid)
             contourline = 0
             layoutline = 0
