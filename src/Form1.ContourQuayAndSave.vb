@@ -63,8 +63,7 @@ Partial Public Class Form1
             g.DrawLine(pen, 0, yi, crtx, yi)
         Next iy
 
-        str = "選定:欲追加等深線"
-        MessageBox.Show(str)
+        MessageBox.Show("選定:欲追加等深線")
         str = InputBox("從資料夾或海圖覓得最終等深線檔contour編號(最終編號 + 1)：", "輸入追加等深線檔編號")
         If str = "" Or Len(Trim(str)) = 0 Then
             If MsgBox("未輸入資料，是否結束？", vbYesNo + vbQuestion, "結束詢問") = vbYes Then
@@ -115,8 +114,7 @@ Partial Public Class Form1
             g.DrawLine(pen, 0, yi, crtx, yi)
         Next iy
 
-        str = "選定:重新建立第n條等深線"
-        MessageBox.Show(str)
+        MessageBox.Show("選定:重新建立第n條等深線")
         str = InputBox("從資料夾或海圖覓得欲重新建立等深線檔contour編號：", "輸入欲修正等深線檔編號")
         If str = "" Or Len(Trim(str)) = 0 Then
             If MsgBox("未輸入資料，是否結束？", vbYesNo + vbQuestion, "結束詢問") = vbYes Then
@@ -412,7 +410,6 @@ Partial Public Class Form1
         Dim zzz As Double
 
         contour_dki(0) = dki
-        str = CStr(ilayoutnum)
         fname6 = Mapname & "_0.contour" 'i(0)為碼頭邊界資料檔
 
         '新增碼頭邊界水深後的資料，存成新檔xxx.contour，不要再寫入.chart檔中
