@@ -1,7 +1,3 @@
-Imports System.Drawing.Drawing2D
-Imports System.Runtime.InteropServices
-Imports System.Windows.Forms.VisualStyles.VisualStyleElement
-
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
